@@ -534,7 +534,7 @@ Public Class Frm商品緊急登録
 
     Private Sub subXml_画面定義_Read()
         Dim XmlSerial As System.Xml.Serialization.XmlSerializer         'XMLファイル
-        Dim objReader As System.IO.StreamReader
+        Dim objReader As System.IO.StreamReader = Nothing
         Dim strXmlFileName As String = ""
 
         With gobjCommDB
@@ -553,10 +553,10 @@ Public Class Frm商品緊急登録
         'XmlSerializerオブジェクトを作成
         'オブジェクトの型を指定する
         XmlSerial = New System.Xml.Serialization.XmlSerializer(GetType(XmlData))
-        'ファイルを開く
-        objReader = New System.IO.StreamReader(strXmlFileName, System.Text.Encoding.Default)
-        'ファイルからXMLファイル.をデシリアライズする
         Try
+            'ファイルを開く
+            objReader = New System.IO.StreamReader(strXmlFileName, System.Text.Encoding.Default)
+            'ファイルからXMLファイル.をデシリアライズする
             Me.mXml画面定義 = CType(XmlSerial.Deserialize(objReader), XmlData)
 
             objReader.Close()
@@ -566,7 +566,9 @@ Public Class Frm商品緊急登録
             sub画面項目セット処理()
 
         Catch ex As Exception
-            objReader.Close()
+            If objReader IsNot Nothing Then
+                objReader.Close()
+            End If
             Dim strErrMsg As String = "運用設定情報の取得エラー" & Chr(13) & Chr(10) & "プログラムを終了します"
             MessageBox.Show(strErrMsg, "確認",
                         MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
