@@ -727,7 +727,8 @@ Public Class Frm商品緊急登録
 
     Private Sub cboBumon_DropDownClosed(sender As Object, e As EventArgs) Handles cboBumon.DropDownClosed
         '一覧部品をすっきりって言うのもなんなんだけど　^^;
-        cboBumon.Width -= lblBumonNM.Width
+        ' Mono raises DropDownClosed a second time when the selection moves the focus.
+        If lblBumonNM.Width < cboBumon.Width Then cboBumon.Width -= lblBumonNM.Width
         txtNM.Focus()
     End Sub
 
@@ -739,8 +740,6 @@ Public Class Frm商品緊急登録
         '名称部品に名称を表示する。
         lblBumonNM.Text = dr("NM").ToString
         subDispTAX(dr.Item("URITAX"), lblTax)
-        '一覧部品をすっきりって言うのもなんなんだけど　^^;
-        cboBumon.Width -= lblBumonNM.Width
         txtNM.Focus()
     End Sub
 
