@@ -75,7 +75,7 @@ Namespace Global.frmMASTER_GET
             Me.lvwList.Location = New System.Drawing.Point(12, 44)
             Me.lvwList.MultiSelect = False
             Me.lvwList.Name = "lvwList"
-            Me.lvwList.Size = New System.Drawing.Size(376, 360)
+            Me.lvwList.Size = New System.Drawing.Size(376, 300)
             Me.lvwList.TabIndex = 3
             Me.lvwList.View = System.Windows.Forms.View.Details
             '
@@ -92,7 +92,7 @@ Namespace Global.frmMASTER_GET
             '
             'btnOK
             '
-            Me.btnOK.Location = New System.Drawing.Point(226, 414)
+            Me.btnOK.Location = New System.Drawing.Point(226, 352)
             Me.btnOK.Name = "btnOK"
             Me.btnOK.Size = New System.Drawing.Size(78, 30)
             Me.btnOK.TabIndex = 4
@@ -100,7 +100,7 @@ Namespace Global.frmMASTER_GET
             '
             'btnCancel
             '
-            Me.btnCancel.Location = New System.Drawing.Point(310, 414)
+            Me.btnCancel.Location = New System.Drawing.Point(310, 352)
             Me.btnCancel.Name = "btnCancel"
             Me.btnCancel.Size = New System.Drawing.Size(78, 30)
             Me.btnCancel.TabIndex = 5
@@ -110,7 +110,7 @@ Namespace Global.frmMASTER_GET
             '
             Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
             Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-            Me.ClientSize = New System.Drawing.Size(400, 456)
+            Me.ClientSize = New System.Drawing.Size(400, 394)
             Me.Controls.Add(Me.lblCond1)
             Me.Controls.Add(Me.txtCond1From)
             Me.Controls.Add(Me.lblCond1Kara)
