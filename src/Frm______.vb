@@ -382,7 +382,7 @@ Public Class Frm商品緊急登録
 
             If objDR.Read() Then
                 sid = CType(Nothing, Long)
-                sid = objDR.Item("CD")
+                sid = CLng(objDR.Item("CD"))
             End If
         Finally
             If objDR IsNot Nothing Then
