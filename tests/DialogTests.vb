@@ -110,4 +110,26 @@ Public Class DialogTests
         Assert.Same(frm.btn実行, frm.ActiveControl)
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub FieldsTakeDigitsCapBytesCheckRangeAndFormat()
+        Dim frm = Open()
+        Dim e As New KeyPressEventArgs("a"c)
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.txtUkin, {e})
+        Assert.True(e.Handled)
+        frm.txtNM.Text = New String("あ"c, 30)
+        Assert.Equal(New String("あ"c, 25), frm.txtNM.Text)
+        frm.txtBumon.Text = "100000"
+        Press(frm, Keys.Enter)
+        Assert.Equal({"入力の値が正しくありません"}, Messages)
+        Assert.Same(frm.txtBumon, frm.ActiveControl)
+        frm.txtBumon.Text = ""
+        Press(frm, Keys.Enter)
+        Assert.Equal("0", frm.txtBumon.Text)
+        Press(frm, Keys.Down)
+        frm.txtUkin.Text = "1234567"
+        Press(frm, Keys.Up)
+        Assert.Equal("1,234,567", frm.txtUkin.Text)
+        frm.Close()
+    End Sub
 End Class
