@@ -12,13 +12,9 @@ Public Class OracleConnection
     Public Sub Open()
         Try
             mcnn.Open()
-        Catch ex As Exception When TypeOf ex Is Npgsql.NpgsqlException OrElse TypeOf ex Is System.Net.Sockets.SocketException
+        Catch ex As Npgsql.NpgsqlException
             Throw New OracleException(ex)
         End Try
-    End Sub
-
-    Public Sub Close()
-        mcnn.Close()
     End Sub
 End Class
 
