@@ -54,11 +54,10 @@ Public Class DialogTests
     Public Sub PickedDepartmentFillsInAndListShrinksBack()
         Dim frm = Open()
         Dim intWidth As Integer = frm.cboBumon.Width
-        Dim raise = Sub(strEvent As String) GetType(ComboBox).GetMethod("On" & strEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.cboBumon, {EventArgs.Empty})
-        raise("DropDown")
+        Raise(frm.cboBumon, "OnDropDown", EventArgs.Empty)
         frm.cboBumon.SelectedIndex = 2
-        raise("SelectionChangeCommitted")
-        raise("DropDownClosed")
+        Raise(frm.cboBumon, "OnSelectionChangeCommitted", EventArgs.Empty)
+        Raise(frm.cboBumon, "OnDropDownClosed", EventArgs.Empty)
         Assert.Equal("3", frm.txtBumon.Text)
         Assert.Equal("切手・印紙", frm.lblBumonNM.Text)
         Assert.Equal("非課税", frm.lblTax.Text)
@@ -115,7 +114,7 @@ Public Class DialogTests
     Public Sub FieldsTakeDigitsCapBytesCheckRangeAndFormat()
         Dim frm = Open()
         Dim e As New KeyPressEventArgs("a"c)
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.txtUkin, {e})
+        Raise(frm.txtUkin, "OnKeyPress", e)
         Assert.True(e.Handled)
         frm.txtNM.Text = New String("あ"c, 30)
         Assert.Equal(New String("あ"c, 25), frm.txtNM.Text)

@@ -61,12 +61,18 @@ Module Harness
     ''' </summary>
     Sub Press(frm As Form, key As Keys)
         Dim e As New KeyEventArgs(key)
-        Dim onKeyDown As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        onKeyDown.Invoke(frm, {e})
+        Raise(frm, "OnKeyDown", e)
         If Not e.Handled AndAlso frm.ActiveControl IsNot Nothing Then
-            onKeyDown.Invoke(frm.ActiveControl, {e})
+            Raise(frm.ActiveControl, "OnKeyDown", e)
         End If
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Calls a control's protected On... method, as Windows Forms does for the event.
+    ''' </summary>
+    Sub Raise(ctl As Control, strMethod As String, e As EventArgs)
+        ctl.GetType().GetMethod(strMethod, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {e})
     End Sub
 
     Function Scalar(db As clsCommDB.mclsCommDB, strSQL As String, ParamArray objParams() As Object) As Object
