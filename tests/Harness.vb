@@ -34,7 +34,9 @@ Module Harness
                                  Next
                              End Sub
         tmr.Start()
-        Return New Frm商品緊急登録.Frm商品緊急登録 With {.CommDB = If(db, NewCommDB())}
+        Dim frm As New Frm商品緊急登録.Frm商品緊急登録 With {.CommDB = If(db, NewCommDB())}
+        AddHandler frm.FormClosed, Sub() tmr.Dispose()
+        Return frm
     End Function
 
     Function Open(Optional db As clsCommDB.mclsCommDB = Nothing) As Frm商品緊急登録.Frm商品緊急登録
