@@ -224,7 +224,6 @@ Module modQuickTool
 
         ' When blnChk_Cancel is True no message is shown, but the result is the same.
         If strErr <> "" AndAlso blnChk_Cancel = False Then
-            strErr = "商品コードのチェックディジット エラー"
             MessageBox.Show(strErr, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
 
