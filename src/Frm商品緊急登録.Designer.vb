@@ -28,11 +28,11 @@ Partial Class Frm商品緊急登録
         Me.lblBumonNM = New System.Windows.Forms.Label()
         Me.cboBumon = New System.Windows.Forms.ComboBox()
         Me.btn実行 = New System.Windows.Forms.Button()
-        Me.Label10 = New System.Windows.Forms.Label()
+        Me.lblF12 = New System.Windows.Forms.Label()
         Me.btn中止 = New System.Windows.Forms.Button()
         Me.lblF3 = New System.Windows.Forms.Label()
         Me.btnExit = New System.Windows.Forms.Button()
-        Me.lbl01 = New System.Windows.Forms.Label()
+        Me.lblF1 = New System.Windows.Forms.Label()
         Me.lblMessage = New System.Windows.Forms.Label()
         Me.txtTenpo = New NnsTextBox.NnsTextBox()
         Me.lblTenpoCD = New System.Windows.Forms.Label()
@@ -202,17 +202,17 @@ Partial Class Frm商品緊急登録
         Me.btn実行.Text = "実　行"
         Me.btn実行.UseVisualStyleBackColor = False
         '
-        'Label10
+        'lblF12
         '
-        Me.Label10.AccessibleRole = System.Windows.Forms.AccessibleRole.TitleBar
-        Me.Label10.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
-        Me.Label10.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label10.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label10.Location = New System.Drawing.Point(456, 380)
-        Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(78, 16)
-        Me.Label10.TabIndex = 34
-        Me.Label10.Text = "F12"
+        Me.lblF12.AccessibleRole = System.Windows.Forms.AccessibleRole.TitleBar
+        Me.lblF12.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.lblF12.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblF12.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblF12.Location = New System.Drawing.Point(456, 380)
+        Me.lblF12.Name = "lblF12"
+        Me.lblF12.Size = New System.Drawing.Size(78, 16)
+        Me.lblF12.TabIndex = 34
+        Me.lblF12.Text = "F12"
         '
         'btn中止
         '
@@ -254,17 +254,17 @@ Partial Class Frm商品緊急登録
         Me.btnExit.Text = "終 了"
         Me.btnExit.UseVisualStyleBackColor = False
         '
-        'lbl01
+        'lblF1
         '
-        Me.lbl01.AccessibleRole = System.Windows.Forms.AccessibleRole.TitleBar
-        Me.lbl01.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
-        Me.lbl01.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.lbl01.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.lbl01.Location = New System.Drawing.Point(26, 380)
-        Me.lbl01.Name = "lbl01"
-        Me.lbl01.Size = New System.Drawing.Size(78, 16)
-        Me.lbl01.TabIndex = 32
-        Me.lbl01.Text = "F1"
+        Me.lblF1.AccessibleRole = System.Windows.Forms.AccessibleRole.TitleBar
+        Me.lblF1.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.lblF1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblF1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblF1.Location = New System.Drawing.Point(26, 380)
+        Me.lblF1.Name = "lblF1"
+        Me.lblF1.Size = New System.Drawing.Size(78, 16)
+        Me.lblF1.TabIndex = 32
+        Me.lblF1.Text = "F1"
         '
         'lblMessage
         '
@@ -340,11 +340,11 @@ Partial Class Frm商品緊急登録
         Me.Controls.Add(Me.txtTenpo)
         Me.Controls.Add(Me.lblTenpoCD)
         Me.Controls.Add(Me.btn実行)
-        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.lblF12)
         Me.Controls.Add(Me.btn中止)
         Me.Controls.Add(Me.lblF3)
         Me.Controls.Add(Me.btnExit)
-        Me.Controls.Add(Me.lbl01)
+        Me.Controls.Add(Me.lblF1)
         Me.Controls.Add(Me.lblMessage)
         Me.Controls.Add(Me.cboBumon)
         Me.Controls.Add(Me.lblTax)
@@ -371,11 +371,11 @@ Partial Class Frm商品緊急登録
     Friend WithEvents lblBumonNM As System.Windows.Forms.Label
     Friend WithEvents cboBumon As System.Windows.Forms.ComboBox
     Friend WithEvents btn実行 As System.Windows.Forms.Button
-    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents lblF12 As System.Windows.Forms.Label
     Friend WithEvents btn中止 As System.Windows.Forms.Button
     Friend WithEvents lblF3 As System.Windows.Forms.Label
     Friend WithEvents btnExit As System.Windows.Forms.Button
-    Friend WithEvents lbl01 As System.Windows.Forms.Label
+    Friend WithEvents lblF1 As System.Windows.Forms.Label
     Friend WithEvents lblMessage As System.Windows.Forms.Label
     Friend WithEvents txtTenpo As NnsTextBox.NnsTextBox
     Friend WithEvents lblTenpoCD As System.Windows.Forms.Label
