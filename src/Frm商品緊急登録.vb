@@ -413,12 +413,12 @@ Public Class Frm商品緊急登録
                         MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End If
-        Dim urltax As Integer = dr.Item("URITAX")
+        Dim uriTax As Integer = dr.Item("URITAX")
         Dim siretax As Integer = dr.Item("SIRTAX")
 
         ' An existing row with the same company, store, department, name and price is reused; its
         ' code is returned and nothing is inserted. Only the first matching row is read.
-        Dim id As Nullable(Of Long) = CheckSyohn(name, bumon, price, urltax)
+        Dim id As Nullable(Of Long) = CheckSyohn(name, bumon, price, uriTax)
         If id.HasValue Then
             SyohnCd = id.Value
             Return True
@@ -472,13 +472,13 @@ Public Class Frm商品緊急登録
 
             .mstrNM = name
             .mintBUMON = bumon
-            .mintURITAX = urltax
+            .mintURITAX = uriTax
             .mintSIRTAX = siretax
             .mlngTANTO = glngIni担当者
             ' The entered price is taken as tax-excluded for URITAX 0 and tax-included for URITAX
             ' 1. The other price is derived using the rounding mode gintIn端数処理. Any other value
             ' stores the same price in both columns.
-            Select Case urltax
+            Select Case uriTax
                 Case 0
                     .mdecUKIN = price
                     .mdecUKINS = fncGet税込額(.mdecUKIN, Me.gintIn端数処理, .mintBUMON)
