@@ -14,7 +14,7 @@ Module modQuickTool
         Dim bln税率取得 As Boolean
         Dim strBUF As String
         Dim int税率NO As Integer = 1
-        Dim dec税込額 As Decimal = 0  '2017A050
+        Dim dec税率 As Decimal = 0  '2017A050
 
         bln税率取得 = True
         '税率NO検索
@@ -46,9 +46,9 @@ Module modQuickTool
                     ' RITU2 applies from ZDATE onward, and a ZDATE of zero means RITU1 is always
                     ' used.
                     If .mintZDATE = 0 Or .mintZDATE > gobjCommDB.mintSYSDATE Then
-                        dec税込額 = .mdecRITU1
+                        dec税率 = .mdecRITU1
                     Else
-                        dec税込額 = .mdecRITU2
+                        dec税率 = .mdecRITU2
                     End If
                 End If
             End With
@@ -65,7 +65,7 @@ Module modQuickTool
             .mintInType = int端数処理
             .mintInKeta = 0
             ' CInt rounds half to even, so a rate of 8.5 is passed on as 8.
-            .mintTAX = CInt(dec税込額)
+            .mintTAX = CInt(dec税率)
             .subTAXIN()
         End With
 
@@ -79,7 +79,7 @@ Module modQuickTool
         Dim bln税率取得 As Boolean
         Dim strBUF As String
         Dim int税率NO As Integer = 1
-        Dim dec税抜額 As Decimal = 0
+        Dim dec税率 As Decimal = 0
 
         bln税率取得 = True
         '税率NO検索
@@ -108,9 +108,9 @@ Module modQuickTool
                     'ＤＢからシステム日付を取得する
                     gobjCommDB.pfcGetSysdate()
                     If .mintZDATE = 0 Or .mintZDATE > gobjCommDB.mintSYSDATE Then
-                        dec税抜額 = .mdecRITU1
+                        dec税率 = .mdecRITU1
                     Else
-                        dec税抜額 = .mdecRITU2
+                        dec税率 = .mdecRITU2
                     End If
                 End If
             End With
@@ -125,7 +125,7 @@ Module modQuickTool
             .mdecTAXInData = dec税込額
             .mintInType = int端数処理
             .mintInKeta = 0
-            .mintTAX = CInt(dec税抜額)
+            .mintTAX = CInt(dec税率)
             .subTAXOut()
         End With
 
