@@ -15,7 +15,7 @@ Module modQuickSyohn
     Public gintIni端末 As Int32
     Public gstrIni端末名称 As String       'インストール時に決定
     Public glngIni担当者 As Long           'インストール時に決定  2008/11/07　追加
-    Public gintInt複数起動 As Int32
+    Public gintIni複数起動 As Int32
     Public gstrIniオラクル As String        'インストール時に決定
     Public gstrIniCSV_READ_PATH As String    'インストール時に決定
     Public gstrIniCSV_READ_PATHLast As String    'インストール時に決定
