@@ -328,7 +328,7 @@ Public Class Frm商品緊急登録
     Private Function CheckSyohn(name As String, bumon As Integer, ukin As Decimal, uriTax As Integer) As Nullable(Of Long)
 
         Dim strSQL As System.Text.StringBuilder = New System.Text.StringBuilder
-        Dim sid As Nullable(Of Long) = CType(Nothing, Long?)
+        Dim sid As Nullable(Of Long) = Nothing
 
         strSQL.Append("SELECT ")
         strSQL.Append("    CD ")
@@ -381,7 +381,6 @@ Public Class Frm商品緊急登録
             End Try
 
             If objDR.Read() Then
-                sid = CType(Nothing, Long)
                 sid = CLng(objDR.Item("CD"))
             End If
         Finally
@@ -636,7 +635,7 @@ Public Class Frm商品緊急登録
                     lbl項目名.Text = Trim(.strName)
                 End If
                 NnsTxt.TabIndex = .intIndex
-                NnsTxt.TabStop = If(.intTabStop = 0, False, True)
+                NnsTxt.TabStop = .intTabStop <> 0
 
                 If lblコメント IsNot Nothing Then
                     lblコメント.Visible = True
@@ -745,7 +744,6 @@ Public Class Frm商品緊急登録
 
     ' *********************************************************************
     Private Function fnc検索ByMasterGet(intMaster As Integer, Optional lblNM As System.Windows.Forms.Control = Nothing) As Long
-        Dim intKey As Integer
         ' Stays -1 when the lookup is cancelled; callers test 0 <= result.
         Dim lng検索CD As Long = -1
 
@@ -813,13 +811,12 @@ Public Class Frm商品緊急登録
         With gFrmMs_Get
             .ShowDialog()
             If .mblnOutFlag = True Then
-                intKey = intMaster
-                Select Case intKey
+                Select Case intMaster
                     Case -14
                     Case Else
                         Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
                 End Select
-                lng検索CD = CLng(.mlngOutCD)
+                lng検索CD = .mlngOutCD
 
                 If lblNM IsNot Nothing Then
                     lblNM.Text = RTrim(.mstrOutNM)
