@@ -152,7 +152,7 @@ Public Class Frm商品緊急登録
         ' Clearing sets txtTenpo to "0", so the store must be written after it.
         subClearValue(True)
         txtTenpo.Text = gintIni店舗.ToString()
-        lblMessage.Text = gudt項目(1).strMemo1
+        lblMessage.Text = gudt項目(KeyCtrl.部門).strMemo1
         txtBumon.SelectAll()
         txtBumon.Focus()
     End Sub
@@ -568,7 +568,7 @@ Public Class Frm商品緊急登録
             If objReader IsNot Nothing Then
                 objReader.Close()
             End If
-            Dim strErrMsg As String = "運用設定情報の取得エラー" & Chr(13) & Chr(10) & "プログラムを終了します"
+            Dim strErrMsg As String = "運用設定情報の取得エラー" & vbCrLf & "プログラムを終了します"
             MessageBox.Show(strErrMsg, "確認",
                         MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Me.Close()
@@ -582,13 +582,13 @@ Public Class Frm商品緊急登録
         Me.Text = mXml画面定義.XmlTitle & "  Ver " & Me.ProductVersion
 
         strData = Split(mXml画面定義.Xml部門, ",")
-        sub各項目定義変換処理(strData, 1)
+        sub各項目定義変換処理(strData, KeyCtrl.部門)
 
         strData = Split(mXml画面定義.Xml商品名, ",")
-        sub各項目定義変換処理(strData, 2)
+        sub各項目定義変換処理(strData, KeyCtrl.商品名)
 
         strData = Split(mXml画面定義.Xml売価, ",")
-        sub各項目定義変換処理(strData, 3)
+        sub各項目定義変換処理(strData, KeyCtrl.売価)
 
     End Sub
 
@@ -647,10 +647,10 @@ Public Class Frm商品緊急登録
 
     Private Sub sub画面項目セット処理()
         With Me
-            subSet画面項目属性(1, .lblBumonCD, .txtBumon, .lblBumonNM)
+            subSet画面項目属性(KeyCtrl.部門, .lblBumonCD, .txtBumon, .lblBumonNM)
 
-            subSet画面項目属性(2, .lblNM, .txtNM)
-            subSet画面項目属性(3, .lblUkin, .txtUkin)
+            subSet画面項目属性(KeyCtrl.商品名, .lblNM, .txtNM)
+            subSet画面項目属性(KeyCtrl.売価, .lblUkin, .txtUkin)
 
         End With
     End Sub
@@ -681,7 +681,7 @@ Public Class Frm商品緊急登録
             lblBumonNM.Text = r.Item("NM").ToString
             subDispTAX(r.Item("URITAX"), lblTax)
         Else
-            lblBumonNM.Text = "未登録"
+            lblBumonNM.Text = C_NM_NG
             subDispTAX(-1, lblTax)
         End If
         lblBumonNM.Refresh()
