@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 1, 2, 3, 6, 7 and 8: opening, the department, clearing, exiting and moving between fields.
+''' Opening, the department, clearing, exiting and moving between fields.
 ''' </summary>
 Public Class DialogTests
     <Fact>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 4: the department lookup, shown again and again from the same instance.
+''' The department lookup, shown again and again from the same instance.
 ''' </summary>
 Public Class LookupTests
     <Fact>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 5: registration (F12), and the rules it rests on.
+''' Registration (F12), and the rules it rests on.
 ''' </summary>
 Public Class RegisterTests
     Private ReadOnly db As clsCommDB.mclsCommDB = NewCommDB()
